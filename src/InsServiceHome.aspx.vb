@@ -21,7 +21,6 @@ Public Class Insurance_InsServiceHome
         Try
             Dim dtMenuRights As DataTable
             Dim objMenuBLL As New Cylaza.Mediware.CAS.Domain.MenuBLL
-            dtMenuRights = New DataTable
             Dim sQueryStr As String = ""
 
             dtMenuRights = objMenuBLL.GetUserMenuData(Session("HoCode"), Session("UserCode"), Session("UserName"), "IN", "E", "TM")
@@ -29,8 +28,6 @@ Public Class Insurance_InsServiceHome
                 If dtMenuRights.Rows.Count > 0 Then
                     sQueryStr = dtMenuRights.Rows(0).Item("MenuUrl")
 
-                    Dim dr As DataRow
-                    dr = dtMenuRights.NewRow()
                     ' Appends Module with "&" when the URL already has a query string, otherwise
                     ' with "?", e.g. "a.aspx" becomes "a.aspx?Module=" plus the row's value.
                     If sQueryStr.Contains("?") Then
